@@ -591,9 +591,9 @@ Public Class MainForm
                                             fColor = "Red"
                                         End If
 
-                                        labelList.Item(cnt).Font = New System.Drawing.Font(fName, fSize, fStyle)
-                                        labelList.Item(cnt).ForeColor = System.Drawing.Color.FromName(fColor)
-                                        labelList.Item(cnt).TextAlign = fAlign
+                                        labelNumList.Item(cnt).Font = New System.Drawing.Font(fName, fSize, fStyle)
+                                        labelNumList.Item(cnt).ForeColor = System.Drawing.Color.FromName(fColor)
+                                        labelNumList.Item(cnt).TextAlign = fAlign
 
                                     End Try
 
@@ -753,7 +753,8 @@ Public Class MainForm
 
         printDialog.Document = PrintDocument
         If printDialog.ShowDialog() = DialogResult.OK Then
-
+            ' A print preview may have left its preview controller on the document.
+            PrintDocument.PrintController = New StandardPrintController()
             PrintDocument.Print()
         End If
 
