@@ -1531,8 +1531,9 @@ Public Class MainForm
 
         ' This gives the number of panels for a circuit count: two cells per panel, plus room for
         ' the two primary feed cells. For example, 14 circuits give (14 + 2) / 2 = 8 panels with
-        ' 16 cells. The result is a panel count, not a cell count.
-        Return CInt((circuitNum + 2) / 2)
+        ' 16 cells, and an odd count rounds up: 15 circuits give 9. The result is a panel count,
+        ' not a cell count.
+        Return CInt(Math.Ceiling((circuitNum + 2) / 2))
 
     End Function
 

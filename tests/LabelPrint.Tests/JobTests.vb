@@ -322,11 +322,12 @@ Public Class JobTests
         ' The guide is looked for beside the program's own .exe, so the program itself runs here.
         Ui.Run(Sub()
                    Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LabelPrint.exe")
-                   Dim shown As New List(Of String)
+                   Dim windows As Func(Of String()) = Function() Ui.Tool("xdotool", "search --onlyvisible --maxdepth 1 --name .").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+                   Dim shown As New List(Of String)(windows())
                    Dim nextWindow As Func(Of String) = Function()
                                                            Dim found As String = Nothing
                                                            Ui.Pump(Function()
-                                                                       found = Ui.Tool("xdotool", "search --onlyvisible --name .").Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries).FirstOrDefault(Function(w) Not shown.Contains(w))
+                                                                       found = windows().FirstOrDefault(Function(w) Not shown.Contains(w))
                                                                        Return found IsNot Nothing
                                                                    End Function, "a window of the program")
                                                            shown.Add(found)
@@ -335,20 +336,24 @@ Public Class JobTests
                    Using p As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
                        Dim output As Threading.Tasks.Task(Of String) = p.StandardOutput.ReadToEndAsync()
                        Dim errors As Threading.Tasks.Task(Of String) = p.StandardError.ReadToEndAsync()
-                       Dim start As String = nextWindow()
-                       Ui.Wait(1000)
-                       Dim size As Match = Regex.Match(Ui.Tool("xdotool", "getwindowgeometry " & start), "(\d+)x(\d+)")
-                       ' The middle of the sheet picture, at (235, 400) of the 634 x 479 start screen.
-                       Ui.Tool("xdotool", String.Format("mousemove --window {0} {1} {2} click 1", start, 235 * CInt(size.Groups(1).Value) \ 634, 400 * CInt(size.Groups(2).Value) \ 479))
-                       nextWindow()
-                       Ui.Wait(1000)
-                       Ui.Tool("xdotool", "key F1")
-                       Assert.True(p.WaitForExit(20000), "Help under Mono ends the program")
-                       ' Mono cannot open a document: it refuses the guide as a program, with Access
-                       ' denied where the file is there, and file not found where it is not.
-                       Dim report As String = output.Result & errors.Result
-                       Assert.Contains("MainForm.ProcessHelp", report)
-                       Assert.Contains("Access denied", report)
+                       Try
+                           Dim start As String = nextWindow()
+                           Ui.Wait(1000)
+                           Dim size As Match = Regex.Match(Ui.Tool("xdotool", "getwindowgeometry " & start), "(\d+)x(\d+)")
+                           ' The middle of the sheet picture, at (235, 400) of the 634 x 479 start screen.
+                           Ui.Tool("xdotool", String.Format("mousemove --window {0} {1} {2} click 1", start, 235 * CInt(size.Groups(1).Value) \ 634, 400 * CInt(size.Groups(2).Value) \ 479))
+                           nextWindow()
+                           Ui.Wait(1000)
+                           Ui.Tool("xdotool", "key F1")
+                           Assert.True(p.WaitForExit(20000), "Help under Mono ends the program")
+                           ' Mono cannot open a document: it refuses the guide as a program, with Access
+                           ' denied where the file is there, and file not found where it is not.
+                           Dim report As String = output.Result & errors.Result
+                           Assert.Contains("MainForm.ProcessHelp", report)
+                           Assert.Contains("Access denied", report)
+                       Finally
+                           If Not p.HasExited Then p.Kill()
+                       End Try
                    End Using
                    Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(exe), "Doc", "操作説明書.pdf")))
                End Sub)

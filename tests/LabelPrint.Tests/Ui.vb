@@ -223,7 +223,8 @@ Public NotInheritable Class Ui
 
     ''' <summary>Runs a command and returns what it printed.</summary>
     Public Shared Function Tool(name As String, args As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo(name, args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Using p As Process = Process.Start(New ProcessStartInfo(name, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Dim complaints As Threading.Tasks.Task(Of String) = p.StandardError.ReadToEndAsync()
             Dim text As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
             Return text
