@@ -16,6 +16,7 @@ Public NotInheritable Class Ui
     Private Shared ReadOnly work As New BlockingCollection(Of Action)
     Private Shared ReadOnly handling As New HashSet(Of Form)
     Private Shared failure As ExceptionDispatchInfo
+    Private Shared lastClick As Date
 
     Shared Sub New()
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Path.GetTempPath(), "labelprint-tests-" & Guid.NewGuid().ToString("N")))
@@ -141,15 +142,24 @@ Public NotInheritable Class Ui
     End Function
 
     ''' <summary>Clicks the middle of a control with the mouse.</summary>
-    Public Shared Sub Click(c As Control, Optional times As Integer = 1, Optional pump As Boolean = True, Optional area As Rectangle = Nothing)
+    Public Shared Sub Click(c As Control, Optional times As Integer = 1, Optional pumped As Boolean = True, Optional area As Rectangle = Nothing)
         If area.IsEmpty Then area = c.ClientRectangle
         Dim p As Point = c.PointToScreen(New Point(area.X + area.Width \ 2, area.Y + area.Height \ 2))
-        Xdo(String.Format("mousemove {0} {1} click --repeat {2} --delay 120 1", p.X, p.Y, times), pump)
+        ' Two clicks closer together than the double-click time would make a double click.
+        Wait(CInt(Math.Max(0, 700 - (Date.Now - lastClick).TotalMilliseconds)))
+        Dim ups As Integer = 0
+        Dim counter As MouseEventHandler = Sub() ups += 1
+        AddHandler c.MouseUp, counter
+        Xdo(String.Format("mousemove {0} {1} click --repeat {2} --delay 120 1", p.X, p.Y, times), pumped)
+        If pumped Then Pump(Function() ups >= times, "the click reached " & c.Name)
+        RemoveHandler c.MouseUp, counter
+        lastClick = Date.Now
     End Sub
 
     ''' <summary>Types text on the keyboard.</summary>
-    Public Shared Sub Type(text As String)
+    Public Shared Sub Type(box As TextBox, text As String)
         Xdo("type --delay 50 " & text)
+        Pump(Function() box.Text.EndsWith(text), "typed into the box")
     End Sub
 
     ''' <summary>
@@ -167,12 +177,12 @@ Public NotInheritable Class Ui
 
     ''' <summary>Without pump, the click is left to the running message loop: an application's
     ''' last form must close there, since a nested DoEvents would take its quit message.</summary>
-    Private Shared Sub Xdo(args As String, Optional pump As Boolean = True)
-        If pump Then Application.DoEvents()
+    Private Shared Sub Xdo(args As String, Optional pumped As Boolean = True)
+        If pumped Then Application.DoEvents()
         Using p As Process = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False})
             p.WaitForExit()
         End Using
-        If pump Then Wait(400)
+        If pumped Then Wait(100)
     End Sub
 
     ''' <summary>Lets the forms run for a while.</summary>
