@@ -61,10 +61,11 @@ Public Class JobTests
         Ui.Run(Sub()
                    Dim f As MainForm = Ui.OpenEditor()
                    Ui.NameCells(f)(2).Text = "kept"
+                   Ui.NumberCells(f)(15).Text = "30"
                    f.circuitNumBox.Text = "20"
                    f.btnSetCircuitNum.PerformClick()
                    Assert.Equal(11, f.LabelEditPanel.Controls.Count)
-                   Assert.Equal(",," & String.Join(",", Enumerable.Range(1, 20)), Ui.Numbers(f))
+                   Assert.Equal(",," & String.Join(",", Enumerable.Range(1, 13).Concat(Enumerable.Range(30, 7))), Ui.Numbers(f))
                    Assert.Equal("kept", Ui.NameCells(f)(2).Text)
                    Assert.False(f.pnlPaper.Visible)
                    f.circuitNumBox.Text = "32"

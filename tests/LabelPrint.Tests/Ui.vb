@@ -175,8 +175,8 @@ Public NotInheritable Class Ui
         Wait(100)
     End Sub
 
-    ''' <summary>Without pump, the click is left to the running message loop: an application's
-    ''' last form must close there, since a nested DoEvents would take its quit message.</summary>
+    ''' <summary>Unpumped, the input is left to the running message loop: an application's last
+    ''' form must close there, since a nested DoEvents would take its quit message.</summary>
     Private Shared Sub Xdo(args As String, Optional pumped As Boolean = True)
         If pumped Then Application.DoEvents()
         Using p As Process = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False})
@@ -234,7 +234,7 @@ Public NotInheritable Class Ui
     ''' <summary>Runs a command and returns what it printed.</summary>
     Public Shared Function Tool(name As String, args As String) As String
         Using p As Process = Process.Start(New ProcessStartInfo(name, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
-            Dim complaints As Threading.Tasks.Task(Of String) = p.StandardError.ReadToEndAsync()
+            p.StandardError.ReadToEndAsync()
             Dim text As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
             Return text
@@ -258,8 +258,7 @@ Public NotInheritable Class Ui
         start.Show()
         Pump(Function() start.Visible, "start screen shown")
         Click(start.Img_makeHome)
-        Dim editor As MainForm = Find(Of MainForm)()
-        Return editor
+        Return Find(Of MainForm)()
     End Function
 
 End Class
