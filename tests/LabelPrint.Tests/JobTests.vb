@@ -246,7 +246,7 @@ Public Class JobTests
     Sub Job11_SaveAndSaveAs()
         Ui.Run(Sub()
                    Dim f As MainForm = Ui.OpenEditor()
-                   Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".lbl")
+                   Dim fileName As String = Ui.TempLbl()
                    Ui.NameCells(f)(2).Text = "照明" & vbCrLf & "TV"
                    Ui.ReplyFile(fileName)
                    f.ToolButtonSave.PerformClick()
@@ -269,7 +269,7 @@ Public Class JobTests
     Sub Job12_OpenFile()
         Ui.Run(Sub()
                    Dim f As MainForm = Ui.OpenEditor()
-                   Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".lbl")
+                   Dim fileName As String = Ui.TempLbl()
                    Dim sheet As New Text.StringBuilder()
                    For i As Integer = 0 To 21
                        sheet.AppendLine(CStr(i + 1) & vbTab & "DejaVu Sans" & vbTab & "9" & vbTab & "1" & vbTab & "Green" & vbTab & "16")
@@ -363,7 +363,7 @@ Public Class JobTests
     Sub Job15_ExitSavesUnsavedChangesAndShowsStartScreen()
         Ui.Run(Sub()
                    Dim f As MainForm = Ui.OpenEditor()
-                   Dim fileName As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".lbl")
+                   Dim fileName As String = Ui.TempLbl()
                    Ui.Click(Ui.NameCells(f)(2))
                    f.ToolButtonAlignLeft.PerformClick()
                    Ui.Reply("Yes")

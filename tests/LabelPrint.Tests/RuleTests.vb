@@ -6,13 +6,9 @@ Public Class RuleTests
 
     Private Shared ReadOnly sjis As Encoding = Encoding.GetEncoding("shift_jis")
 
-    Private Shared Function TempLbl() As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".lbl")
-    End Function
-
     ''' <summary>A sheet of the given number of cells whose lines hold only the text.</summary>
     Private Shared Function PlainSheet(cells As Integer) As String
-        Dim fileName As String = TempLbl()
+        Dim fileName As String = Ui.TempLbl()
         File.WriteAllLines(fileName, Enumerable.Range(0, cells * 2).Select(Function(i) If(i Mod 2 = 0, CStr(i \ 2), "name" & CStr(i \ 2))), sjis)
         Return fileName
     End Function
@@ -57,7 +53,7 @@ Public Class RuleTests
                    Ui.NumberCells(f)(15).Text = "二十"
                    Ui.NumberCells(f)(15).TextAlign = ContentAlignment.MiddleLeft
                    Dim before As String() = Ui.NameCells(f).Concat(Ui.NumberCells(f)).Select(AddressOf Ui.Describe).ToArray()
-                   Dim fileName As String = TempLbl()
+                   Dim fileName As String = Ui.TempLbl()
                    Ui.ReplyFile(fileName)
                    f.MenuItemSaveAs.PerformClick()
                    f.circuitNumBox.Text = "20"

@@ -231,6 +231,11 @@ Public NotInheritable Class Ui
         Return String.Join("|", l.Text, l.Font.Name, l.Font.SizeInPoints, l.Font.Style, l.ForeColor.Name, l.TextAlign)
     End Function
 
+    ''' <summary>A new .lbl file name in the temporary folder.</summary>
+    Public Shared Function TempLbl() As String
+        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".lbl")
+    End Function
+
     ''' <summary>Runs a command and returns what it printed.</summary>
     Public Shared Function Tool(name As String, args As String) As String
         Using p As Process = Process.Start(New ProcessStartInfo(name, args) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
