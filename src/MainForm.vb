@@ -918,6 +918,8 @@ Public Class MainForm
             '選択中のテキストボックスがある場合、そのテキストボックスを閉じる
             selectedLabel.Text = selectedTextBox.Text
             selectedLabel.Parent.Controls.Remove(selectedTextBox)
+            ' Mono leaves the keyboard focus on the removed box, so the sheet takes it.
+            LabelEditPanel.Focus()
             selectedTextBox = Nothing
         ElseIf (Me.selectedLabel IsNot Nothing) Then
             '選択中のテキストボックスが無い場合、選択されたラベルをテキストボックスとして展開する
@@ -1404,6 +1406,8 @@ Public Class MainForm
             '選択されたテキストボックスの内容を確定
             selectedLabel.Text = selectedTextBox.Text
             selectedLabel.Parent.Controls.Remove(selectedTextBox)
+            ' Mono leaves the keyboard focus on the removed box, so the sheet takes it.
+            LabelEditPanel.Focus()
         End If
         selectedTextBox = Nothing
         selectedLabel = CType(sender, Label)
@@ -1411,8 +1415,11 @@ Public Class MainForm
         labelEditing = True
         DispFontInfo()
         ' A full refresh makes every cell repaint, so the old selection loses its highlighted
-        ' border.
+        ' border. Mono's does not reach the cells, so each panel is refreshed as well.
         Me.Refresh()
+        For Each labelPanel As Control In LabelEditPanel.Controls
+            labelPanel.Refresh()
+        Next
     End Sub
 
     ''' <summary>
@@ -1701,10 +1708,14 @@ Public Class MainForm
             While (labelNumList.Count > afterCircuitNum * 2)
                 labelNumList.RemoveAt(labelNumList.Count - 1)
             End While
-            ' The selection is cleared because it may point at a removed cell.
+            ' The selection is cleared because it may point at a removed cell. Mono's refresh of
+            ' the form does not reach the cells, so each panel is refreshed as well.
             Me.selectedLabel = Nothing
             DispFontInfo()
             Me.Refresh()
+            For Each labelPanel As Control In LabelEditPanel.Controls
+                labelPanel.Refresh()
+            Next
         ElseIf (circuitNumDelta > 0) Then
             '自動スクロールを一旦無効化(要素生成で処理が重くなるため)
             LabelEditPanel.AutoScroll = False

@@ -104,7 +104,14 @@ Public Class JobTests
         Ui.Run(Sub()
                    Dim f As MainForm = Ui.OpenEditor()
                    Dim cells As List(Of Label) = Ui.NameCells(f)
+                   Dim painted As New List(Of Label)
+                   Ui.Click(cells(3))
+                   For Each c As Label In {cells(2), cells(3)}
+                       AddHandler c.Paint, Sub(s As Object, e As PaintEventArgs) painted.Add(CType(s, Label))
+                   Next
                    Ui.Click(cells(2))
+                   Assert.Contains(cells(2), painted)
+                   Assert.Contains(cells(3), painted)
                    Assert.True(f.StatusStrip.Visible)
                    Assert.Equal(f.LabelEditPanel.Font.Name, f.statusLblFontName.Text)
                    Assert.Equal("8 pt", f.statusLblFontSize.Text)
@@ -124,6 +131,7 @@ Public Class JobTests
                    Ui.Click(cells(0))
                    Assert.Equal("c", cells(5).Text)
                    Assert.Empty(cells(5).Parent.Controls.OfType(Of TextBox)())
+                   Ui.Key(Keys.Right)
                End Sub)
     End Sub
 

@@ -163,13 +163,13 @@ Public NotInheritable Class Ui
     End Sub
 
     ''' <summary>
-    ''' Presses a command or dialog key (F1, F2, arrows) on the focused control, handing it to the
-    ''' forms as the program's message loop does; Mono's DoEvents, which the tests pump with, leaves
-    ''' such keys out.
+    ''' Presses a command or dialog key (F1, F2, arrows) on the control that holds the keyboard
+    ''' focus, even one removed from its form, handing it to the forms as the program's message loop
+    ''' does; Mono's DoEvents, which the tests pump with, leaves such keys out.
     ''' </summary>
     Public Shared Sub Key(k As Keys)
-        Dim shown As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).ToList()
-        Dim target As Control = If(shown.SelectMany(Function(f) Controls(f)).FirstOrDefault(Function(c) c.Focused), shown.Last())
+        Dim focus As Object = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("GetFocus", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
+        Dim target As Control = If(Control.FromHandle(CType(focus, IntPtr)), Application.OpenForms.Cast(Of Form)().Last(Function(f) f.Visible))
         Dim m As Message = Message.Create(target.Handle, &H100, New IntPtr(k), IntPtr.Zero)
         Assert.Equal(PreProcessControlState.MessageProcessed, target.PreProcessControlMessage(m))
         Wait(100)
