@@ -662,8 +662,13 @@ Public Class MainForm
                 ' When the file is shorter than the sheet on screen, the extra panels and their
                 ' cells are removed from the end. For example, a 20-circuit sheet (11 panels) that
                 ' opens a 14-circuit file (8 panels) loses panels 8–10 and cells 16–21.
+                ' Removing a panel does not dispose it, nor its frame bitmap, so both are disposed
+                ' here.
                 While GetRptNum(Me.currentCircuitNum) < LabelEditPanel.Controls.Count
+                    Dim removedPanel As Control = LabelEditPanel.Controls(LabelEditPanel.Controls.Count - 1)
                     LabelEditPanel.Controls.RemoveAt(LabelEditPanel.Controls.Count - 1)
+                    removedPanel.BackgroundImage.Dispose()
+                    removedPanel.Dispose()
                 End While
                 While LabelEditPanel.Controls.Count * 2 < labelList.Count
                     labelList.RemoveAt(labelList.Count - 1)
@@ -1284,7 +1289,14 @@ Public Class MainForm
         'リストの初期化
         labelList.Clear()
         labelNumList.Clear()
+        ' Clear does not dispose the panels, nor their frame bitmaps, so both are disposed after it.
+        Dim oldPanels(LabelEditPanel.Controls.Count - 1) As Control
+        LabelEditPanel.Controls.CopyTo(oldPanels, 0)
         LabelEditPanel.Controls.Clear()
+        For Each oldPanel As Control In oldPanels
+            oldPanel.BackgroundImage.Dispose()
+            oldPanel.Dispose()
+        Next
 
         'ラベルの作成、配置
         For i As Integer = 0 To num - 1
@@ -1697,8 +1709,12 @@ Public Class MainForm
 
         If (circuitNumDelta < 0) Then
             'パネルの削除
+            ' Removing a panel does not dispose it, nor its frame bitmap, so both are disposed here.
             While (afterCircuitNum < Me.LabelEditPanel.Controls.Count)
+                Dim removedPanel As Control = LabelEditPanel.Controls(LabelEditPanel.Controls.Count - 1)
                 Me.LabelEditPanel.Controls.RemoveAt(LabelEditPanel.Controls.Count - 1)
+                removedPanel.BackgroundImage.Dispose()
+                removedPanel.Dispose()
             End While
             ' Each remaining panel owns two cells in each list, so both lists are trimmed to twice
             ' the panel count.
@@ -1972,7 +1988,8 @@ Public Class MainForm
 
         '大本ラベルのデータ
         Dim myAssembly As [Assembly] = [Assembly].GetExecutingAssembly()
-        ' NoClip lets text that overflows its rectangle still print.
+        ' NoClip lets text that overflows its rectangle still print. Each string format, brush
+        ' and bitmap is disposed once drawn, since every page draws every panel.
         Dim strForm As New StringFormat(StringFormatFlags.NoClip)
         Dim shapeRectangle As Rectangle
         Dim constrB As Brush
@@ -1996,6 +2013,8 @@ Public Class MainForm
         shapeRectangle = New Rectangle(CInt(offsetX + (num * labelSize.Width)), offsetY + 1, CInt(labelSize.Width), CInt(labelSize.Height / 2) - 3)
         constrB = New SolidBrush(topLabel.ForeColor)
         g.DrawString(topLabel.Text, topLabel.Font, constrB, shapeRectangle, strForm)
+        constrB.Dispose()
+        strForm.Dispose()
 
         strForm = New StringFormat(StringFormatFlags.NoClip)
         Select Case bottomLabel.TextAlign
@@ -2012,6 +2031,8 @@ Public Class MainForm
         shapeRectangle = New Rectangle(CInt(offsetX + (num * labelSize.Width)), offsetY + CInt(labelSize.Height / 2) + 2, CInt(labelSize.Width), CInt(labelSize.Height / 2) - 3)
         constrB = New SolidBrush(bottomLabel.ForeColor)
         g.DrawString(bottomLabel.Text, bottomLabel.Font, constrB, shapeRectangle, strForm)
+        constrB.Dispose()
+        strForm.Dispose()
 
         strForm = New StringFormat(StringFormatFlags.NoClip)
 
@@ -2031,6 +2052,8 @@ Public Class MainForm
         shapeRectangle = New Rectangle(CInt(offsetX + 1 + (num * labelSize.Width)), offsetY + CInt(labelSize.Height / 2) - 3, 4, 4)
         constrB = New SolidBrush(topNumLabel.ForeColor)
         g.DrawString(topNumLabel.Text, topNumLabel.Font, constrB, shapeRectangle, strForm)
+        constrB.Dispose()
+        strForm.Dispose()
 
         strForm = New StringFormat(StringFormatFlags.NoClip)
 
@@ -2048,6 +2071,8 @@ Public Class MainForm
         shapeRectangle = New Rectangle(CInt(offsetX + 12 + (num * labelSize.Width)), offsetY + CInt(labelSize.Height / 2) + 0, 4, 4)
         constrB = New SolidBrush(bottomNumLabel.ForeColor)
         g.DrawString(bottomNumLabel.Text, bottomNumLabel.Font, constrB, shapeRectangle, strForm)
+        constrB.Dispose()
+        strForm.Dispose()
 
         ' The frame bitmap is drawn after the text, on top of it. Panel 0 gets the left-end frame;
         ' the last panel, or panel 10 in type 2, gets the right-end frame; all others get the
@@ -2071,6 +2096,7 @@ Public Class MainForm
         End If
 
         g.DrawImage(bmp, offsetX + (num * labelSize.Width), offsetY, labelSize.Width, labelSize.Height)
+        bmp.Dispose()
 
         If isMid Then
             ' num changes only to place the extra frame, since this panel's text has already been
@@ -2078,18 +2104,21 @@ Public Class MainForm
             num += 1
             bmp = New Bitmap(myAssembly.GetManifestResourceStream("LabelPrint.label_right1.png"))
             g.DrawImage(bmp, offsetX + (num * labelSize.Width), offsetY, labelSize.Width, labelSize.Height)
+            bmp.Dispose()
 
         End If
         If isRight1 Then
             num += 1
             bmp = New Bitmap(myAssembly.GetManifestResourceStream("LabelPrint.label_right2.png"))
             g.DrawImage(bmp, offsetX + (num * labelSize.Width), offsetY, labelSize.Width, labelSize.Height)
+            bmp.Dispose()
 
         End If
         If isLeft Then
             num -= 1
             bmp = New Bitmap(myAssembly.GetManifestResourceStream("LabelPrint.label_left.png"))
             g.DrawImage(bmp, offsetX + (num * labelSize.Width), offsetY, labelSize.Width, labelSize.Height)
+            bmp.Dispose()
 
         End If
     End Sub
