@@ -510,7 +510,7 @@ Public Class MainForm
                         End While
 
                         '2行でひとつの回路
-                        If lineCount > (maxCircuitNum + 2) * 2 Then
+                        If lineCount > (maxCircuitNum + NUM_OF_PRIMARY) * 2 Then
                             MsgBox("回路が最大数を超えています。", MsgBoxStyle.Critical, "入力ファイルエラー")
                             Return
                         End If
@@ -525,7 +525,7 @@ Public Class MainForm
                         ' This reverses the line formula: 32 lines give 16 cells, which give 14
                         ' circuits once the two primary feed cells are excluded. The count must
                         ' match an entry loaded from the circuit file.
-                        Dim circuitNum As Integer = lineCount \ 2 - 2
+                        Dim circuitNum As Integer = lineCount \ 2 - NUM_OF_PRIMARY
                         Dim isValidNum As Boolean = False
                         For i As Integer = 0 To circuitList.Count - 1
                             If (circuitList(i).circuitNum = circuitNum) Then
@@ -1552,7 +1552,7 @@ Public Class MainForm
         ' the two primary feed cells. For example, 14 circuits give (14 + 2) / 2 = 8 panels with
         ' 16 cells, and an odd count rounds up: 15 circuits give 9. The result is a panel count,
         ' not a cell count.
-        Return CInt(Math.Ceiling((circuitNum + 2) / 2))
+        Return CInt(Math.Ceiling((circuitNum + NUM_OF_PRIMARY) / 2))
 
     End Function
 
@@ -2186,7 +2186,7 @@ Public Class MainForm
         If selectedLabel Is Nothing Then
             ' With nothing selected, the selection starts at cell 2, the first cell after the
             ' primary feed.
-            index = 2
+            index = NUM_OF_PRIMARY
         Else
             Dim labelName As String = selectedLabel.Name
             If labelName = "" Then
