@@ -64,7 +64,7 @@ Public Class CustomPrintPreview
 
     Private Sub CustomPrintPreview_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         '大きさの変更処理
-        PrintPreviewControl.Width = CInt(Me.Width) - 32
-        PrintPreviewControl.Height = CInt(Me.Height) - 100
+        PrintPreviewControl.Width = Me.Width - 32
+        PrintPreviewControl.Height = Me.Height - 100
     End Sub
 End Class

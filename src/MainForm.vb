@@ -713,8 +713,6 @@ Public Class MainForm
         Me.SaveFileDialog.Filter = "*." + Constants.EXTENSION + "|*." + Constants.EXTENSION
         Me.SaveFileDialog.Title = "名前をつけて保存"
 
-        Dim sb As New StringBuilder()
-
         If Me.SaveFileDialog.ShowDialog() = DialogResult.OK Then
 
             Dim fileStream As Stream
@@ -1054,19 +1052,19 @@ Public Class MainForm
 #Region "リストから選択"
 
     Private Sub LoadNameListBoxA_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadNameListBoxA.DoubleClick
-        If CType(Me.LoadNameListBoxA.SelectedItem, LoadNameListItem) IsNot Nothing Then
+        If Me.LoadNameListBoxA.SelectedItem IsNot Nothing Then
             InputDCLoadName(Me.LoadNameListBoxA)
         End If
     End Sub
 
     Private Sub LoadNameListBoxB_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadNameListBoxB.DoubleClick
-        If CType(Me.LoadNameListBoxB.SelectedItem, LoadNameListItem) IsNot Nothing Then
+        If Me.LoadNameListBoxB.SelectedItem IsNot Nothing Then
             InputDCLoadName(Me.LoadNameListBoxB)
         End If
     End Sub
 
     Private Sub LoadNameListBoxC_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadNameListBoxC.DoubleClick
-        If CType(Me.LoadNameListBoxC.SelectedItem, LoadNameListItem) IsNot Nothing Then
+        If Me.LoadNameListBoxC.SelectedItem IsNot Nothing Then
             InputDCLoadName(Me.LoadNameListBoxC)
         End If
     End Sub
@@ -2156,7 +2154,6 @@ Public Class MainForm
     Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
 
         Dim diff As Integer = 0
-        Dim result As Boolean
         Select Case keyData
             Case Keys.Down
                 diff = 1
@@ -2167,8 +2164,7 @@ Public Class MainForm
             Case Keys.Left
                 diff = -2
             Case Else
-                result = MyBase.ProcessDialogKey(keyData)
-                Return result
+                Return MyBase.ProcessDialogKey(keyData)
         End Select
 
         ' Arrow keys are handled here and never passed on to the base handler.
