@@ -1321,14 +1321,14 @@ Public Class MainForm
         Dim myAssembly As [Assembly] = [Assembly].GetExecutingAssembly()
         ' The manifest name must match the embedded resource. GetManifestResourceStream returns
         ' Nothing for an unknown name, and the Bitmap constructor then throws.
-        Dim bmp3 As New Bitmap(myAssembly.GetManifestResourceStream("LabelPrint.label.png"))
+        Dim bmp As New Bitmap(myAssembly.GetManifestResourceStream("LabelPrint.label.png"))
 
         'パネル
         panel.Size = New Size(73, 243)
         ' Panels are 73 pixels wide but placed 72 apart, so neighbouring panels overlap by one
         ' pixel.
         panel.Location = New System.Drawing.Point(72 * num + 10, 10)
-        panel.BackgroundImage = bmp3
+        panel.BackgroundImage = bmp
         panel.BackgroundImageLayout = ImageLayout.None
         AddHandler panel.Paint, AddressOf LabelPanel_Paint
 
